@@ -4,6 +4,7 @@ Namespace ASP
  Global.System.Diagnostics.DebuggerNonUserCodeAttribute()>  _
 Public Class emr_emrreports_aspx
     Inherits Global.EMR_EMRReports
+    Implements Global.System.Web.SessionState.IRequiresSessionState
     
     Private Shared __initialized As Boolean
     
@@ -64,7 +65,7 @@ Public Class emr_emrreports_aspx
         Dim __parser As Global.System.Web.UI.IParserAccessor = CType(__ctrl,Global.System.Web.UI.IParserAccessor)
         __parser.AddParsedSubObject(New Global.System.Web.UI.LiteralControl(Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10)))
         __parser.AddParsedSubObject(Me.__BuildControldivReportMenu)
-        __parser.AddParsedSubObject(New Global.System.Web.UI.LiteralControl(Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "<iframe id=""frmReports"" style=""width:99%;height:73%;"">" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "</iframe>" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10)))
+        __parser.AddParsedSubObject(New Global.System.Web.UI.LiteralControl(Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "<iframe id=""frmReports"" name=""frmReports"" style=""width:99%;height:73%;"">" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "</iframe>" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10)))
     End Sub
     
     <Global.System.Diagnostics.DebuggerNonUserCodeAttribute()>  _
